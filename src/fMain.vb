@@ -72,6 +72,7 @@ Public Class fMain
 
         InitStepDatabase()
         InitStepTables()
+        InitStepResult()
 
         _oSqlServerVersion = Nothing
 
@@ -359,7 +360,8 @@ Public Class fMain
 
     ''' <summary>
     ''' Builds the script as: optional USE line, optional IDENTITY_INSERT ON, one statement per
-    ''' entry, optional IDENTITY_INSERT OFF, each option followed or preceded by a blank line. Does
+    ''' entry, optional IDENTITY_INSERT OFF, each option followed or preceded by a blank line. With
+    ''' "Save as file" checked, the script is also written to the file chosen in a dialog. Does
     ''' nothing when no column is checked.
     ''' </summary>
     Private Sub Generate()
@@ -420,6 +422,12 @@ Public Class fMain
             oResult.AppendLine("SET IDENTITY_INSERT " & lboTables.Text.ToString & " OFF")
         End If
         txtResult.Text = oResult.ToString
+        If cbSaveAsFile.Checked Then
+            Dim oSaveFileDialog As New SaveFileDialog
+            If oSaveFileDialog.ShowDialog() = DialogResult.OK Then
+                System.IO.File.WriteAllText(oSaveFileDialog.FileName, txtResult.Text)
+            End If
+        End If
         oSql = Nothing
     End Sub
 
