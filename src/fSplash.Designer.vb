@@ -51,7 +51,6 @@ Partial Class fSplash
         Me.Name = "fSplash"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "SQL Generator"
         Me.ResumeLayout(False)
 
     End Sub
