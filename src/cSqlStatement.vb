@@ -125,18 +125,23 @@ Public Class cSqlStatement
 
                 Select Case Column.Type
                     Case "char", "varchar", "nvarchar", "nchar", _
-                         "datetime", "ntext", "text", "smalldatetime"
+                         "datetime", "ntext", "text", "smalldatetime", "uniqueidentifier"
                         sChecker = myDatarow.Item(iCol).ToString()
+                        ' Dates are written as ISO 8601 with milliseconds, which SQL Server reads
+                        ' the same under every language setting.
+                        If TypeOf myDatarow.Item(iCol) Is Date Then
+                            sChecker = CDate(myDatarow.Item(iCol)).ToString("yyyy-MM-ddTHH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
+                        End If
                         ' DBNull becomes an unquoted NULL. Other values are quoted, with embedded
-                        ' quotes doubled.
+                        ' quotes doubled, and Unicode types get the N prefix.
                         If IsDBNull(myDatarow.Item(iCol)) Then
                             sChecker = "NULL"
                             sInsertBody = sInsertBody & "" & Replace(sChecker, "'", "''") & ", "
                         Else
-                            sInsertBody = sInsertBody & "'" & Replace(sChecker, "'", "''") & "', "
+                            sInsertBody = sInsertBody & IIf(Left(Column.Type, 1) = "n", "N'", "'") & Replace(sChecker, "'", "''") & "', "
                         End If
 
-                    Case "float", "money", "real"
+                    Case "float", "money", "real", "smallmoney", "decimal", "numeric"
                         sChecker = myDatarow.Item(iCol).ToString()
                         If Len(sChecker) <= 0 Then
                             sChecker = "NULL"
@@ -151,12 +156,12 @@ Public Class cSqlStatement
                             sChecker = "NULL"
                         End If
                         If Not IsDBNull(myDatarow.Item(iCol)) AndAlso CBool(myDatarow.Item(iCol)) Then
-                            sInsertBody = sInsertBody & sChecker & ", "
+                            sInsertBody = sInsertBody & "1, "
                         Else
-                            sInsertBody = sInsertBody & sChecker & ", "
+                            sInsertBody = sInsertBody & IIf(sChecker = "NULL", sChecker, "0") & ", "
                         End If
 
-                    Case "image"
+                    Case "image", "binary", "varbinary"
                         sChecker = "NULL"
                         If IsDBNull(myDatarow.Item(iCol)) = False Then
                             'Convert to binary

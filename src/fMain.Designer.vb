@@ -260,7 +260,6 @@ Partial Class fMain
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(147, 20)
         Me.txtPassword.TabIndex = 3
-        Me.txtPassword.Text = "admin"
         '
         'Label1
         '

@@ -120,6 +120,8 @@ Public Class fMain
             End If
         End With
 
+        ' A new Connect replaces the connection, so the previous one is closed first.
+        If Not _oSqlConnection Is Nothing Then _oSqlConnection.Close()
         _oSqlConnection = New SqlConnection(oConnection.ConnectionString)
 
 
@@ -159,9 +161,9 @@ Public Class fMain
             _oSqlServerVersion.iVersion = 0
             If Len(oRow.Item("ProductVersion")) > 0 Then
                 Dim sTemp As String
-                ' Only the first character of ProductVersion is read, e.g. "9.00.1399" gives 9; a
-                ' non-numeric first character leaves iVersion at 0.
-                sTemp = Mid(CStr(oRow.Item("ProductVersion")), 1, 1)
+                ' The major version is read up to the first dot, e.g. "9.00.1399" gives 9 and
+                ' "10.0.1600.22" gives 10; a non-numeric one leaves iVersion at 0.
+                sTemp = Split(CStr(oRow.Item("ProductVersion")), ".")(0)
                 If IsNumeric(sTemp) Then
                     _oSqlServerVersion.iVersion = CInt(sTemp)
                 End If
@@ -385,9 +387,9 @@ Public Class fMain
 
             With oRow
                 ' The column rows come from _Sql.GetColumns, which depends on _Sql.Version, so the
-                ' fifth value sits at index 5 on version 8 and index 7 on version 9. Any other
-                ' version adds no columns.
-                If _oSqlServerVersion.iVersion = 8 Then
+                ' fifth value sits at index 7 on version 9 and at index 5 on every other version,
+                ' which _Sql answers with the version 8 queries.
+                If _oSqlServerVersion.iVersion <> 9 Then
 
                     oSql.AddColumn(.Item(0), .Item(1), .Item(2), .Item(3), .Item(5))
                 ElseIf _oSqlServerVersion.iVersion = 9 Then
@@ -403,13 +405,13 @@ Public Class fMain
 
         Dim oResult As New StringBuilder()
         If cbIncludeUseStatement.Checked Then
-            oResult.AppendLine("USE " & lboDatabases.Text.ToString)
+            oResult.AppendLine("USE [" & lboDatabases.Text.ToString.Replace("]", "]]") & "]")
             oResult.AppendLine("")
         End If
         If cbIdentityInsert.Checked Then
             ' The ON line comes before the inserts and the matching OFF line after them, so
             ' explicit identity values can be inserted.
-            oResult.AppendLine("SET IDENTITY_INSERT " & lboTables.Text.ToString & " ON")
+            oResult.AppendLine("SET IDENTITY_INSERT [" & lboTables.Text.ToString.Replace("]", "]]") & "] ON")
             oResult.AppendLine("")
         End If
 
@@ -419,7 +421,7 @@ Public Class fMain
         Next i
         If cbIdentityInsert.Checked Then
             oResult.AppendLine("")
-            oResult.AppendLine("SET IDENTITY_INSERT " & lboTables.Text.ToString & " OFF")
+            oResult.AppendLine("SET IDENTITY_INSERT [" & lboTables.Text.ToString.Replace("]", "]]") & "] OFF")
         End If
         txtResult.Text = oResult.ToString
         If cbSaveAsFile.Checked Then

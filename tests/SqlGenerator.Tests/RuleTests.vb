@@ -23,7 +23,7 @@ End Class
 Public Class SqlStatementTests
 
     <Fact>
-    Public Sub CommaDecimalsAreWrittenWithADot()
+    Public Sub NumbersAndDatesAreWrittenTheSameInEveryCulture()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Using oConnection As New SqlConnection(Connection)
             oConnection.Open()
@@ -31,7 +31,9 @@ Public Class SqlStatementTests
             Dim oStatement As New cSqlStatement
             oStatement.SqlConnection = oConnection
             oStatement.AddColumn("Tests", "dbo", "All Types", "Unit Price", "money")
-            Assert.Equal(New Object() {"INSERT INTO dbo.[All Types] ([Unit Price]) VALUES (1.25)", "INSERT INTO dbo.[All Types] ([Unit Price]) VALUES (NULL)"}, oStatement.GetSqlStatement().ToArray())
+            oStatement.AddColumn("Tests", "dbo", "All Types", "Amount", "decimal")
+            oStatement.AddColumn("Tests", "dbo", "All Types", "Created", "datetime")
+            Assert.Equal("INSERT INTO dbo.[All Types] ([Unit Price], Amount, Created) VALUES (1.25, 2.5, '2006-03-01T09:30:00.123')", oStatement.GetSqlStatement()(0))
         End Using
     End Sub
 

@@ -10,14 +10,14 @@ Imports Xunit
 
 ''' <summary>
 ''' Runs the SQL Server stand-in of stubs/ on loopback with Tests.sql, as a server of one version, for
-''' the tests of one collection.
+''' one test or the tests of one collection.
 ''' </summary>
-Public MustInherit Class StandIn
+Public Class StandIn
     Implements IDisposable
 
     Private ReadOnly _oProcess As Process
 
-    Protected Sub New(ByVal sVersion As String)
+    Public Sub New(ByVal sVersion As String)
         Dim sRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
         Dim sServer As String = Directory.GetFiles(Path.Combine(sRoot, "stubs", "SqlServer", "bin"), "SqlServer.dll", SearchOption.AllDirectories)(0)
         Dim oStart As New ProcessStartInfo("dotnet", String.Format("""{0}"" ""{1}"" --version {2}", sServer, Path.Combine(sRoot, "tests", "SqlGenerator.Tests"), sVersion))
@@ -44,21 +44,9 @@ Public Class Version9
     End Sub
 End Class
 
-Public Class Version8
-    Inherits StandIn
-    Public Sub New()
-        MyBase.New("8")
-    End Sub
-End Class
-
 <CollectionDefinition("Version 9")>
 Public Class Version9Collection
     Implements ICollectionFixture(Of Version9)
-End Class
-
-<CollectionDefinition("Version 8")>
-Public Class Version8Collection
-    Implements ICollectionFixture(Of Version8)
 End Class
 
 ''' <summary>
@@ -70,8 +58,9 @@ Friend Module Wizard
 
     ''' <summary>What step three shows for every column of "All Types".</summary>
     Public Const Inserts As String =
-        "INSERT INTO dbo.[All Types] (Id, Name, [Unit Price], Active, Photo, Created) VALUES (1, 'O''Brien', 1.25, True, 0x1AFF, '03/01/2006 09:30:00')" & vbLf &
-        "INSERT INTO dbo.[All Types] (Id, Name, [Unit Price], Active, Photo, Created) VALUES (2, NULL, NULL, NULL, NULL, NULL)" & vbLf
+        "INSERT INTO dbo.[All Types] (Id, Name, [Unit Price], Active, Photo, Created, Amount, Token, Data) VALUES (1, N'O''Brien', 1.25, 1, 0x1AFF, '2006-03-01T09:30:00.123', 2.5, '6F9619FF-8B86-D011-B42D-00C04FC964FF', 0x01FE)" & vbLf &
+        "INSERT INTO dbo.[All Types] (Id, Name, [Unit Price], Active, Photo, Created, Amount, Token, Data) VALUES (2, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL)" & vbLf &
+        "INSERT INTO dbo.[All Types] (Id, Name, [Unit Price], Active, Photo, Created, Amount, Token, Data) VALUES (3, NULL, NULL, 0, NULL, NULL, NULL, NULL, NULL)" & vbLf
 
     Public Sub Click(ByVal oControl As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oControl, New Object() {EventArgs.Empty})

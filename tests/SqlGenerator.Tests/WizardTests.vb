@@ -18,6 +18,8 @@ Public Class WizardTests
             Assert.Equal("Connect to Database", oForm.lbStepDatabase.Text)
             Assert.Equal(Drawing.Color.Black, oForm.lbStepDatabase.ForeColor)
             Assert.False(oForm.cmdNext.Enabled)
+            ' No password ships with the program.
+            Assert.Equal("", oForm.txtPassword.Text)
         End Using
     End Sub
 
@@ -76,7 +78,7 @@ Public Class WizardTests
     <Fact>
     Public Sub ChoosingATableListsItsColumns()
         Using oForm As fMain = AtColumns("All Types")
-            Assert.Equal(New String() {"Id", "Name", "Unit Price", "Active", "Photo", "Created"}, oForm.lboColumns.Items.Cast(Of Object)().Select(Function(o) oForm.lboColumns.GetItemText(o)).ToArray())
+            Assert.Equal(New String() {"Id", "Name", "Unit Price", "Active", "Photo", "Created", "Amount", "Token", "Data"}, oForm.lboColumns.Items.Cast(Of Object)().Select(Function(o) oForm.lboColumns.GetItemText(o)).ToArray())
             Assert.False(oForm.cmdNext2.Enabled)
             oForm.lboColumns.SetItemChecked(0, True)
             Pick(oForm.lboColumns, "Id")
@@ -108,8 +110,8 @@ Public Class WizardTests
             oForm.cbIdentityInsert.Checked = True
             Click(oForm.cmdGenerateInsert)
             Dim aLines As String() = oForm.txtResult.Text.Replace(vbCr, "").Split(CChar(vbLf))
-            Assert.Equal(New String() {"USE Tests", "", "SET IDENTITY_INSERT All Types ON", ""}, aLines.Take(4).ToArray())
-            Assert.Equal(New String() {"", "SET IDENTITY_INSERT All Types OFF", ""}, aLines.Skip(6).ToArray())
+            Assert.Equal(New String() {"USE [Tests]", "", "SET IDENTITY_INSERT [All Types] ON", ""}, aLines.Take(4).ToArray())
+            Assert.Equal(New String() {"", "SET IDENTITY_INSERT [All Types] OFF", ""}, aLines.Skip(7).ToArray())
         End Using
     End Sub
 
@@ -146,15 +148,17 @@ Public Class WizardTests
 End Class
 
 ''' <summary>
-''' Jobs 4 to 7 against a version 8 stand-in, through its system procedures.
+''' Jobs 4 to 7 against servers of other versions, which the program asks through the system
+''' procedures.
 ''' </summary>
-<Collection("Version 8")>
-Public Class Version8Tests
+Public Class OtherVersionTests
 
-    <Fact>
-    Public Sub TheWizardRunsOnAVersion8Server()
-        Using oForm As fMain = AtResult()
-            Assert.StartsWith("Connected to a MSSQL 2000 Server (SP4)", oForm.txtStatus.Text)
+    <Theory>
+    <InlineData("8", "Connected to a MSSQL 2000 Server (SP4)")>
+    <InlineData("10", "Connected to a Developer Edition")>
+    Public Sub TheWizardRunsOnOtherVersions(ByVal sVersion As String, ByVal sStatus As String)
+        Using oServer As New StandIn(sVersion), oForm As fMain = AtResult()
+            Assert.StartsWith(sStatus, oForm.txtStatus.Text)
             Assert.Equal(Inserts, oForm.txtResult.Text.Replace(vbCr, ""))
         End Using
     End Sub
