@@ -12,7 +12,7 @@ Public Class cSqlStatement
         Dim Database As String
         Dim Owner As String
         Dim Table As String
-        Dim Value As String
+        Dim Name As String
         Dim Type As String
     End Structure
     Private _ColumnList As New ArrayList
@@ -37,13 +37,13 @@ Public Class cSqlStatement
 
 #Region " Public Methods "
 
-    Public Sub AddColumn(ByVal Database As String, ByVal Owner As String, ByVal Table As String, ByVal Value As String, ByVal Type As String)
+    Public Sub AddColumn(ByVal Database As String, ByVal Owner As String, ByVal Table As String, ByVal Name As String, ByVal Type As String)
         Dim SqlColumn As SqlColumn
 
         SqlColumn.Database = Database
         SqlColumn.Owner = Owner
         SqlColumn.Table = Table
-        SqlColumn.Value = Value
+        SqlColumn.Name = Name
         SqlColumn.Type = Type
 
         _ColumnList.Add(SqlColumn)
@@ -59,8 +59,8 @@ Public Class cSqlStatement
         Dim sInsertTail As String = ""
         Dim sInsert As String = ""
         Dim sInsertColumn As String = ""
-        Dim sInsertOwner As String = ""
-        Dim sChecker As String = ""
+        Dim sSelectStatement As String = ""
+        Dim sValue As String = ""
 
         Dim Column As SqlColumn
         Dim iCol As Integer
@@ -87,10 +87,10 @@ Public Class cSqlStatement
                 sInsertColumn = "INSERT INTO " & Column.Owner & "." & Column.Table & " ("
             End If
 
-            If InStr(Column.Value, " ") Then
-                sSelect = sSelect & "[" & Column.Value & "], "
+            If InStr(Column.Name, " ") Then
+                sSelect = sSelect & "[" & Column.Name & "], "
             Else
-                sSelect = sSelect & Column.Value & ", "
+                sSelect = sSelect & Column.Name & ", "
             End If
 
             Column = Nothing
@@ -100,10 +100,10 @@ Public Class cSqlStatement
         sSelect = Left(sSelect, Len(sSelect) - 2)
         ' The trim above drops the trailing ", " and needs at least one added column. Here the
         ' table is always bracketed, unlike the INSERT target.
-        sInsertOwner = "SELECT " & sSelect & " FROM " & _Owner & ".[" & _Table & "]"
+        sSelectStatement = "SELECT " & sSelect & " FROM " & _Owner & ".[" & _Table & "]"
 
         'Execute SELECT query
-        Dim adapter As New SqlDataAdapter(sInsertOwner, _oSqlConnection)
+        Dim adapter As New SqlDataAdapter(sSelectStatement, _oSqlConnection)
         Dim myDataSet As New DataSet()
         Dim myDataTable As DataTable
         Dim myDatarow As DataRow
@@ -121,65 +121,65 @@ Public Class cSqlStatement
             'Show entire row
             For iCol = 0 To _ColumnList.Count - 1
                 Column = _ColumnList(iCol)
-                sChecker = ""
+                sValue = ""
 
                 Select Case Column.Type
                     Case "char", "varchar", "nvarchar", "nchar", _
                          "datetime", "ntext", "text", "smalldatetime", "uniqueidentifier"
-                        sChecker = myDatarow.Item(iCol).ToString()
+                        sValue = myDatarow.Item(iCol).ToString()
                         ' Dates are written as ISO 8601 with milliseconds, which SQL Server reads
                         ' the same under every language setting.
                         If TypeOf myDatarow.Item(iCol) Is Date Then
-                            sChecker = CDate(myDatarow.Item(iCol)).ToString("yyyy-MM-ddTHH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
+                            sValue = CDate(myDatarow.Item(iCol)).ToString("yyyy-MM-ddTHH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
                         End If
                         ' DBNull becomes an unquoted NULL. Other values are quoted, with embedded
                         ' quotes doubled, and Unicode types get the N prefix.
                         If IsDBNull(myDatarow.Item(iCol)) Then
-                            sChecker = "NULL"
-                            sInsertBody = sInsertBody & "" & Replace(sChecker, "'", "''") & ", "
+                            sValue = "NULL"
+                            sInsertBody = sInsertBody & "" & Replace(sValue, "'", "''") & ", "
                         Else
-                            sInsertBody = sInsertBody & IIf(Left(Column.Type, 1) = "n", "N'", "'") & Replace(sChecker, "'", "''") & "', "
+                            sInsertBody = sInsertBody & IIf(Left(Column.Type, 1) = "n", "N'", "'") & Replace(sValue, "'", "''") & "', "
                         End If
 
                     Case "float", "money", "real", "smallmoney", "decimal", "numeric"
-                        sChecker = myDatarow.Item(iCol).ToString()
-                        If Len(sChecker) <= 0 Then
-                            sChecker = "NULL"
+                        sValue = myDatarow.Item(iCol).ToString()
+                        If Len(sValue) <= 0 Then
+                            sValue = "NULL"
                         End If
                         ' Comma decimal separators become dots, e.g. 12,5 turns into 12.5. DBNull
                         ' gives an empty string and so NULL.
-                        sInsertBody = sInsertBody & "" & Replace(sChecker, ",", ".") & ", "
+                        sInsertBody = sInsertBody & "" & Replace(sValue, ",", ".") & ", "
 
                     Case "bit"
-                        sChecker = myDatarow.Item(iCol).ToString()
-                        If Len(sChecker) <= 0 Then
-                            sChecker = "NULL"
+                        sValue = myDatarow.Item(iCol).ToString()
+                        If Len(sValue) <= 0 Then
+                            sValue = "NULL"
                         End If
                         If Not IsDBNull(myDatarow.Item(iCol)) AndAlso CBool(myDatarow.Item(iCol)) Then
                             sInsertBody = sInsertBody & "1, "
                         Else
-                            sInsertBody = sInsertBody & IIf(sChecker = "NULL", sChecker, "0") & ", "
+                            sInsertBody = sInsertBody & IIf(sValue = "NULL", sValue, "0") & ", "
                         End If
 
                     Case "image", "binary", "varbinary"
-                        sChecker = "NULL"
+                        sValue = "NULL"
                         If IsDBNull(myDatarow.Item(iCol)) = False Then
                             'Convert to binary
                             Dim arrBin() As Byte
                             arrBin = myDatarow.Item(iCol)
                             ' The bytes become a hex literal, e.g. &H1A and &HFF give 0x1AFF.
-                            sChecker = "0x" & BitConverter.ToString(arrBin).Replace("-", String.Empty)
+                            sValue = "0x" & BitConverter.ToString(arrBin).Replace("-", String.Empty)
                         End If
-                        sInsertBody = sInsertBody & sChecker & ", "
+                        sInsertBody = sInsertBody & sValue & ", "
 
                     ' Other types are written unquoted. An empty string, including DBNull, becomes
                     ' NULL.
                     Case Else
-                        sChecker = myDatarow.Item(iCol).ToString()
-                        If Len(sChecker) <= 0 Then
-                            sChecker = "NULL"
+                        sValue = myDatarow.Item(iCol).ToString()
+                        If Len(sValue) <= 0 Then
+                            sValue = "NULL"
                         End If
-                        sInsertBody = sInsertBody & sChecker & ", "
+                        sInsertBody = sInsertBody & sValue & ", "
                 End Select
 
                 Column = Nothing
