@@ -51,24 +51,21 @@ Public Class fMain
 
         oDataTable = oInstances.GetDataSources
 
-        Dim oInstanceTable As ArrayList
+        Dim oInstanceList As ArrayList
         Dim oInstanceRow As DataRow
         Dim sInstance As String
 
-        oInstanceTable = New ArrayList()
-        oInstanceTable = New ArrayList()
-        Dim oRows As IEnumerator = oDataTable.Rows.GetEnumerator()
+        oInstanceList = New ArrayList()
 
-        Do While oRows.MoveNext()
-            oInstanceRow = oRows.Current
+        For Each oInstanceRow In oDataTable.Rows
             sInstance = oInstanceRow("ServerName").ToString
             If Len(oInstanceRow("InstanceName").ToString) > 0 Then
                 sInstance &= "\" & oInstanceRow("InstanceName").ToString
             End If
-            oInstanceTable.Add(sInstance)
-        Loop
+            oInstanceList.Add(sInstance)
+        Next
 
-        cboSqlInstances.DataSource = oInstanceTable
+        cboSqlInstances.DataSource = oInstanceList
 
         InitStepDatabase()
         InitStepTables()
@@ -105,8 +102,8 @@ Public Class fMain
     End Sub
 
     Private Sub cmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
-        Dim oConnection As New SqlConnectionStringBuilder
-        With oConnection
+        Dim oConnectionStringBuilder As New SqlConnectionStringBuilder
+        With oConnectionStringBuilder
             ' The combo's text is read, so a name typed in that is not in the list is used as
             ' well.
             .DataSource = cboSqlInstances.Text
@@ -122,7 +119,7 @@ Public Class fMain
 
         ' A new Connect replaces the connection, so the previous one is closed first.
         If Not _oSqlConnection Is Nothing Then _oSqlConnection.Close()
-        _oSqlConnection = New SqlConnection(oConnection.ConnectionString)
+        _oSqlConnection = New SqlConnection(oConnectionStringBuilder.ConnectionString)
 
 
         Try
@@ -392,7 +389,7 @@ Public Class fMain
                 If _oSqlServerVersion.iVersion <> 9 Then
 
                     oSql.AddColumn(.Item(0), .Item(1), .Item(2), .Item(3), .Item(5))
-                ElseIf _oSqlServerVersion.iVersion = 9 Then
+                Else
 
                     oSql.AddColumn(.Item(0), .Item(1), .Item(2), .Item(3), .Item(7))
                 End If
