@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The jobs of the wizard, one test each, through fMain against a version 9 stand-in.
+''' Each step of the wizard, through fMain against a version 9 stand-in.
 ''' </summary>
 <Collection("Version 9")>
 Public Class WizardTests
@@ -148,8 +148,8 @@ Public Class WizardTests
 End Class
 
 ''' <summary>
-''' Jobs 4 to 7 against servers of other versions, which the program asks through the system
-''' procedures.
+''' Connect through generating against servers of other versions, which the program asks through
+''' the system procedures.
 ''' </summary>
 Public Class OtherVersionTests
 
